@@ -1,0 +1,54 @@
+Imports System.IO
+
+Public Class Form2
+
+    Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' This lists the full paths in the Report folder next to the executable. The folder must
+        ' exist, otherwise GetFiles throws.
+        For Each suti In Directory.GetFiles(My.Application.Info.DirectoryPath.ToString + "\Report")
+            ' FSO is the shared Module1 field, so this replaces the object it held.
+            FSO = suti
+            ListBox1.Items.Add(FSO)
+        Next suti
+        Me.Opacity = 0.85
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Try
+            Dim linelist As String
+            ' With no selection this is Nothing, and the Delete call throws into the message
+            ' below.
+            linelist = ListBox1.SelectedItem
+            File.Delete(linelist)
+            ' The item is removed only after Delete returns without throwing.
+            ListBox1.Items.Remove(linelist)
+            If (File.Exists(linelist)) Then
+                File.Delete(linelist)
+            End If
+        Catch
+            MsgBox("Can't delete file")
+        End Try
+
+    End Sub
+
+    Private Sub ListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
+        ' This also runs when an item is removed. Any error here leaves the previous text shown.
+        On Error Resume Next
+        Dim myFile As String
+        myFile = ListBox1.SelectedItem
+        Dim myReader As New System.IO.StreamReader(myFile)
+        TextBox1.Text = myReader.ReadToEnd()
+        myReader.Close()
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        ' The text box is cleared too, so it never shows text from a file that is no longer
+        ' listed.
+        ListBox1.Items.Clear()
+        TextBox1.Text = ""
+        For Each suti In Directory.GetFiles(My.Application.Info.DirectoryPath.ToString + "\Report")
+            FSO = suti
+            ListBox1.Items.Add(FSO)
+        Next suti
+    End Sub
+End Class
