@@ -354,8 +354,6 @@ Partial Public Class Form1
                                                     Me.NotifyIcon1.BalloonTipText = "Can't delete " & drive.Name & "Autorun.inf"
                                                     Me.NotifyIcon1.ShowBalloonTip(1)
                                                 End Try
-                                            Else
-                                            End If
                                         Else
                                             If File.Exists(drive.Name & "\Autorun.inf") Then
                                                 Dim ans As String
@@ -383,6 +381,7 @@ Partial Public Class Form1
                                                 Else
                                                 End If
                                             Else
+                                            End If
                                             End If
                                         End If
                                     Catch

@@ -13,4 +13,26 @@ Partial Public Class Form1
         UserControl11.Hide()
     End Sub
 
+    Private Sub PictureBox3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox3.Click
+        ShowPage(Settings1)
+    End Sub
+
+    Private Sub PictureBox4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox4.Click
+        ShowPage(Tools1)
+    End Sub
+
+    Private Sub PictureBox5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox5.Click
+        ShowPage(About1)
+    End Sub
+
+    Private Sub PictureBox6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox6.Click
+        ShowPage(UserControl11)
+    End Sub
+
+    Private Sub ShowPage(ByVal page As UserControl)
+        For Each p As UserControl In New UserControl() {Protection1, Settings1, Tools1, About1, UserControl11}
+            p.Visible = p Is page
+        Next
+    End Sub
+
 End Class

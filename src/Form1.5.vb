@@ -318,7 +318,6 @@ Partial Public Class Form1
                                     NotifyIcon1.BalloonTipText = delete
                                     NotifyIcon1.ShowBalloonTip(1)
                                 End Try
-                            End If
                         Else
                             If File.Exists(d.Name + "\" + "Autorun.inf") Then
                                 Dim rResult As String
@@ -346,6 +345,7 @@ Partial Public Class Form1
                                     End Try
                                 Else
                                 End If
+                            End If
                             End If
                         End If
                     Catch

@@ -2,7 +2,9 @@ Imports System.IO
 
 Module Module1
 
-    Public Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Long)
+    Public Sub Sleep(ByVal dwMilliseconds As Long)
+        Threading.Thread.Sleep(dwMilliseconds)
+    End Sub
 
     ''' <summary>
     ''' This is a late-bound COM object. Drv takes its drive collection when the module is first

@@ -1,12 +1,39 @@
 Public Class UserControl1
 
+    ''' <summary>
+    ''' The update file on the read server (My.Settings.ReadServer): first line the newest version,
+    ''' second line the address of the new patch.exe.
+    ''' </summary>
+    Private Function UpdateFile() As String()
+        Using client As New Net.WebClient
+            Return client.DownloadString(My.Settings.ReadServer).Split(New Char() {vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        End Using
+    End Function
+
+    Private Function IsConnectionAvailable() As Boolean
+        Try
+            UpdateFile()
+            Return True
+        Catch
+            Return False
+        End Try
+    End Function
+
+    Private Function newversion() As String
+        Return UpdateFile()(0).Trim
+    End Function
+
+    Private Function download() As String
+        Return UpdateFile()(1).Trim
+    End Function
+
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim watx As Object
         watx = CreateObject("WScript.Shell")
         Try
             If IsConnectionAvailable() Then
                 watx.regwrite("HKEY_LOCAL_MACHINE\Software\ralriBex\updateinfo\newversion", newversion)
-                watx.regwrite("HKEY_LOCAL_MACHINE\Software\ralriBex\updateinfo\readserver", "http://www.updates.example/25updownload.txt")
+                watx.regwrite("HKEY_LOCAL_MACHINE\Software\ralriBex\updateinfo\readserver", My.Settings.ReadServer)
                 watx.regwrite("HKEY_LOCAL_MACHINE\Software\ralriBex\updateinfo\download", download)
                 watx.regwrite("HKEY_LOCAL_MACHINE\Software\ralriBex\location", Application.ExecutablePath.ToString)
             End If

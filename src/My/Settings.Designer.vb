@@ -42,6 +42,15 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://www.updates.example/25updownload.txt")> _
+        Public ReadOnly Property ReadServer() As String
+            Get
+                Return CType(Me("ReadServer"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 

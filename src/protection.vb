@@ -1,0 +1,3 @@
+Public Class protection
+
+End Class
