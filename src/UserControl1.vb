@@ -20,11 +20,11 @@ Public Class UserControl1
     End Function
 
     Private Function newversion() As String
-        Return UpdateFile()(0).Trim
+        Return UpdateFile()(0)
     End Function
 
     Private Function download() As String
-        Return UpdateFile()(1).Trim
+        Return UpdateFile()(1)
     End Function
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click

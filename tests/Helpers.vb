@@ -1,6 +1,3 @@
-Imports Microsoft.Win32
-Imports ralriBex
-
 ''' <summary>
 ''' What the tests share: Form1 as the program builds it, its switches in the registry, its
 ''' Report folder, and the stand-in flash drive of stubs/usbdrive.sh.

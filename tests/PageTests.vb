@@ -1,5 +1,3 @@
-Imports ralriBex
-
 ''' <summary>Form1's pages, its window and tray menu, the settings switches and Report Control.</summary>
 Public Class PageTests
 

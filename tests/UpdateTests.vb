@@ -1,7 +1,3 @@
-Imports System.Net
-Imports System.Net.Sockets
-Imports Microsoft.Win32
-
 ''' <summary>
 ''' The update page against the stand-in update server: python3's http.server on a free port of
 ''' 127.0.0.1, serving 25updownload.txt and the stand-in patch.exe.
