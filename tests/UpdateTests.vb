@@ -78,6 +78,7 @@ Public Class UpdateTests
         Dim log = Path.ChangeExtension(patch, ".log")
         File.Delete(log)
         Dim form = ShownForm1()
+        Click(form.UserControl11.Button1)
         Click(form.UserControl11.Button2)
 
         Assert.Equal(File.ReadAllBytes(Path.Combine(Folder, "patch.exe")), File.ReadAllBytes(patch))
