@@ -69,6 +69,8 @@ Partial Public Class Form1
                                                             If File.Exists(drive.Name & a1) Then
                                                                 File.SetAttributes(drive.Name & a1, FileAttributes.Normal)
                                                                 File.Delete(drive.Name & a1)
+                                                            Else
+                                                                Exit Try
                                                             End If
                                                             Dim target1 As String = "Deleted : " & time & " - " & drive.Name & a1 & vbCrLf
                                                             My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Today.Day & "-" & Today.Month & "-" & Today.Year, target1, True)
@@ -84,6 +86,8 @@ Partial Public Class Form1
                                                                 If File.Exists(drive.Name & a1) Then
                                                                     File.SetAttributes(drive.Name & a1, FileAttributes.Normal)
                                                                     File.Delete(drive.Name & a1)
+                                                                Else
+                                                                    Exit Try
                                                                 End If
                                                                 Dim target1 As String = "Deleted : " & time & " - " & drive.Name & a1 & vbCrLf
                                                                 My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Today.Day & "-" & Today.Month & "-" & Today.Year, target1, True)
@@ -102,6 +106,8 @@ Partial Public Class Form1
                                                             If File.Exists(drive.Name & a1) Then
                                                                 File.SetAttributes(drive.Name & a1, FileAttributes.Normal)
                                                                 File.Delete(drive.Name & a1)
+                                                            Else
+                                                                Exit Try
                                                             End If
                                                             Dim target1 As String = "Deleted : " & time & " - " & drive.Name & a1 & vbCrLf
                                                             My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Today.Day & "-" & Today.Month & "-" & Today.Year, target1, True)
@@ -138,6 +144,8 @@ Partial Public Class Form1
                                                             If File.Exists(drive.Name & a1) Then
                                                                 File.SetAttributes(drive.Name & a1, FileAttributes.Normal)
                                                                 File.Delete(drive.Name & a1)
+                                                            Else
+                                                                Exit Try
                                                             End If
                                                             Dim target1 As String = "Deleted : " & time & " - " & drive.Name & a1 & vbCrLf
                                                             My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Today.Day & "-" & Today.Month & "-" & Today.Year, target1, True)
@@ -153,6 +161,8 @@ Partial Public Class Form1
                                                                 If File.Exists(drive.Name & a1) Then
                                                                     File.SetAttributes(drive.Name & a1, FileAttributes.Normal)
                                                                     File.Delete(drive.Name & a1)
+                                                                Else
+                                                                    Exit Try
                                                                 End If
                                                                 Dim target1 As String = "Deleted : " & time & " - " & drive.Name & a1 & vbCrLf
                                                                 My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Today.Day & "-" & Today.Month & "-" & Today.Year, target1, True)
@@ -171,6 +181,8 @@ Partial Public Class Form1
                                                             If File.Exists(drive.Name & a1) Then
                                                                 File.SetAttributes(drive.Name & a1, FileAttributes.Normal)
                                                                 File.Delete(drive.Name & a1)
+                                                            Else
+                                                                Exit Try
                                                             End If
                                                             Dim target1 As String = "Deleted : " & time & " - " & drive.Name & a1 & vbCrLf
                                                             My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Today.Day & "-" & Today.Month & "-" & Today.Year, target1, True)
@@ -207,6 +219,8 @@ Partial Public Class Form1
                                                             If File.Exists(drive.Name & a1) Then
                                                                 File.SetAttributes(drive.Name & a1, FileAttributes.Normal)
                                                                 File.Delete(drive.Name & a1)
+                                                            Else
+                                                                Exit Try
                                                             End If
                                                             Dim target1 As String = "Deleted : " & time & " - " & drive.Name & a1 & vbCrLf
                                                             My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Today.Day & "-" & Today.Month & "-" & Today.Year, target1, True)
@@ -222,6 +236,8 @@ Partial Public Class Form1
                                                                 If File.Exists(drive.Name & a1) Then
                                                                     File.SetAttributes(drive.Name & a1, FileAttributes.Normal)
                                                                     File.Delete(drive.Name & a1)
+                                                                Else
+                                                                    Exit Try
                                                                 End If
                                                                 Dim target1 As String = "Deleted : " & time & " - " & drive.Name & a1 & vbCrLf
                                                                 My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Today.Day & "-" & Today.Month & "-" & Today.Year, target1, True)
@@ -240,6 +256,8 @@ Partial Public Class Form1
                                                             If File.Exists(drive.Name & a1) Then
                                                                 File.SetAttributes(drive.Name & a1, FileAttributes.Normal)
                                                                 File.Delete(drive.Name & a1)
+                                                            Else
+                                                                Exit Try
                                                             End If
                                                             Dim target1 As String = "Deleted : " & time & " - " & drive.Name & a1 & vbCrLf
                                                             My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Today.Day & "-" & Today.Month & "-" & Today.Year, target1, True)
@@ -276,6 +294,8 @@ Partial Public Class Form1
                                                             If File.Exists(drive.Name & a1) Then
                                                                 File.SetAttributes(drive.Name & a1, FileAttributes.Normal)
                                                                 File.Delete(drive.Name & a1)
+                                                            Else
+                                                                Exit Try
                                                             End If
                                                             Dim target1 As String = "Deleted : " & time & " - " & drive.Name & a1 & vbCrLf
                                                             My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Today.Day & "-" & Today.Month & "-" & Today.Year, target1, True)
@@ -291,6 +311,8 @@ Partial Public Class Form1
                                                                 If File.Exists(drive.Name & a1) Then
                                                                     File.SetAttributes(drive.Name & a1, FileAttributes.Normal)
                                                                     File.Delete(drive.Name & a1)
+                                                                Else
+                                                                    Exit Try
                                                                 End If
                                                                 Dim target1 As String = "Deleted : " & time & " - " & drive.Name & a1 & vbCrLf
                                                                 My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Today.Day & "-" & Today.Month & "-" & Today.Year, target1, True)
@@ -309,6 +331,8 @@ Partial Public Class Form1
                                                             If File.Exists(drive.Name & a1) Then
                                                                 File.SetAttributes(drive.Name & a1, FileAttributes.Normal)
                                                                 File.Delete(drive.Name & a1)
+                                                            Else
+                                                                Exit Try
                                                             End If
                                                             Dim target1 As String = "Deleted : " & time & " - " & drive.Name & a1 & vbCrLf
                                                             My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Today.Day & "-" & Today.Month & "-" & Today.Year, target1, True)

@@ -28,6 +28,8 @@ Partial Public Class Form1
                                             If File.Exists(d.Name + a1) Then
                                                 File.SetAttributes(d.Name + a1, FileAttributes.Normal)
                                                 File.Delete(d.Name + a1)
+                                            Else
+                                                Exit Try
                                             End If
                                             Dim datdel As String = "Deleted : " + dtime + " - " + d.Name + a1 + Environment.NewLine
                                             My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString + "\Report\" + Date.Today.Day.ToString + "-" + Date.Today.Month.ToString + "-" + Date.Today.Year.ToString, datdel, True)
@@ -43,6 +45,8 @@ Partial Public Class Form1
                                                 If File.Exists(d.Name + a1) Then
                                                     File.SetAttributes(d.Name + a1, FileAttributes.Normal)
                                                     File.Delete(d.Name + a1)
+                                                Else
+                                                    Exit Try
                                                 End If
                                                 Dim datdel As String = "Deleted : " + dtime + " - " + d.Name + a1 + Environment.NewLine
                                                 My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString + "\Report\" + Date.Today.Day.ToString + "-" + Date.Today.Month.ToString + "-" + Date.Today.Year.ToString, datdel, True)
@@ -60,6 +64,8 @@ Partial Public Class Form1
                                             If File.Exists(d.Name + a1) Then
                                                 File.SetAttributes(d.Name + a1, FileAttributes.Normal)
                                                 File.Delete(d.Name + a1)
+                                            Else
+                                                Exit Try
                                             End If
                                             Dim datdel As String = "Deleted : " + dtime + " - " + d.Name + a1 + Environment.NewLine
                                             My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString + "\Report\" + Date.Today.Day.ToString + "-" + Date.Today.Month.ToString + "-" + Date.Today.Year.ToString, datdel, True)
@@ -94,6 +100,8 @@ Partial Public Class Form1
                                             If File.Exists(d.Name + a1) Then
                                                 File.SetAttributes(d.Name + a1, FileAttributes.Normal)
                                                 File.Delete(d.Name + a1)
+                                            Else
+                                                Exit Try
                                             End If
                                             Dim datdel As String = "Deleted : " + dtime + " - " + d.Name + a1 + Environment.NewLine
                                             My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString + "\Report\" + Date.Today.Day.ToString + "-" + Date.Today.Month.ToString + "-" + Date.Today.Year.ToString, datdel, True)
@@ -110,6 +118,8 @@ Partial Public Class Form1
                                                 If File.Exists(d.Name + a1) Then
                                                     File.SetAttributes(d.Name + a1, FileAttributes.Normal)
                                                     File.Delete(d.Name + a1)
+                                                Else
+                                                    Exit Try
                                                 End If
                                                 Dim datdel As String = "Deleted : " + dtime + " - " + d.Name + a1 + Environment.NewLine
                                                 My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString + "\Report\" + Date.Today.Day.ToString + "-" + Date.Today.Month.ToString + "-" + Date.Today.Year.ToString, datdel, True)
@@ -128,6 +138,8 @@ Partial Public Class Form1
                                             If File.Exists(d.Name + a1) Then
                                                 File.SetAttributes(d.Name + a1, FileAttributes.Normal)
                                                 File.Delete(d.Name + a1)
+                                            Else
+                                                Exit Try
                                             End If
                                             Dim datdel As String = "Deleted : " + dtime + " - " + d.Name + a1 + Environment.NewLine
                                             My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString + "\Report\" + Date.Today.Day.ToString + "-" + Date.Today.Month.ToString + "-" + Date.Today.Year.ToString, datdel, True)
@@ -166,6 +178,8 @@ Partial Public Class Form1
                                             If File.Exists(d.Name + a1) Then
                                                 File.SetAttributes(d.Name + a1, FileAttributes.Normal)
                                                 File.Delete(d.Name + a1)
+                                            Else
+                                                Exit Try
                                             End If
                                             Dim datdel As String = "Deleted : " + dtime + " - " + d.Name + a1 + Environment.NewLine
                                             My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString + "\Report\" + Date.Today.Day.ToString + "-" + Date.Today.Month.ToString + "-" + Date.Today.Year.ToString, datdel, True)
@@ -182,6 +196,8 @@ Partial Public Class Form1
                                                 If File.Exists(d.Name + a1) Then
                                                     File.SetAttributes(d.Name + a1, FileAttributes.Normal)
                                                     File.Delete(d.Name + a1)
+                                                Else
+                                                    Exit Try
                                                 End If
                                                 Dim datdel As String = "Deleted : " + dtime + " - " + d.Name + a1 + Environment.NewLine
                                                 My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString + "\Report\" + Date.Today.Day.ToString + "-" + Date.Today.Month.ToString + "-" + Date.Today.Year.ToString, datdel, True)
@@ -200,6 +216,8 @@ Partial Public Class Form1
                                             If File.Exists(d.Name + a1) Then
                                                 File.SetAttributes(d.Name + a1, FileAttributes.Normal)
                                                 File.Delete(d.Name + a1)
+                                            Else
+                                                Exit Try
                                             End If
                                             Dim datdel As String = "Deleted : " + dtime + " - " + d.Name + a1 + Environment.NewLine
                                             My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString + "\Report\" + Date.Today.Day.ToString + "-" + Date.Today.Month.ToString + "-" + Date.Today.Year.ToString, datdel, True)
@@ -237,6 +255,8 @@ Partial Public Class Form1
                                             If File.Exists(d.Name + a1) Then
                                                 File.SetAttributes(d.Name + a1, FileAttributes.Normal)
                                                 File.Delete(d.Name + a1)
+                                            Else
+                                                Exit Try
                                             End If
                                             Dim datdel As String = "Deleted : " + dtime + " - " + d.Name + a1 + Environment.NewLine
                                             My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString + "\Report\" + Date.Today.Day.ToString + "-" + Date.Today.Month.ToString + "-" + Date.Today.Year.ToString, datdel, True)
@@ -253,6 +273,8 @@ Partial Public Class Form1
                                                 If File.Exists(d.Name + a1) Then
                                                     File.SetAttributes(d.Name + a1, FileAttributes.Normal)
                                                     File.Delete(d.Name + a1)
+                                                Else
+                                                    Exit Try
                                                 End If
                                                 Dim datdel As String = "Deleted : " + dtime + " - " + d.Name + a1 + Environment.NewLine
                                                 My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString + "\Report\" + Date.Today.Day.ToString + "-" + Date.Today.Month.ToString + "-" + Date.Today.Year.ToString, datdel, True)
@@ -271,6 +293,8 @@ Partial Public Class Form1
                                             If File.Exists(d.Name + a1) Then
                                                 File.SetAttributes(d.Name + a1, FileAttributes.Normal)
                                                 File.Delete(d.Name + a1)
+                                            Else
+                                                Exit Try
                                             End If
                                             Dim datdel As String = "Deleted : " + dtime + " - " + d.Name + a1 + Environment.NewLine
                                             My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString + "\Report\" + Date.Today.Day.ToString + "-" + Date.Today.Month.ToString + "-" + Date.Today.Year.ToString, datdel, True)

@@ -23,7 +23,7 @@ Partial Public Class Form1
                                     If a1 <> "" Then
                                         Try
                                             If shell.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\autokill") = "1" Then
-                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1)
+                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1) Else Exit Try
                                                 Dim DiskF As String = "Deleted : " & timee & " - " & oDrive.Name & a1 & vbCrLf
                                                 My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
                                                 Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & a1)
@@ -34,7 +34,7 @@ Partial Public Class Form1
                                             Else
                                                 Dim rezult As String = MsgBox("Do you want to delete " & oDrive.Name & a1 & "?", MsgBoxStyle.YesNo)
                                                 If rezult = 6 Then
-                                                    If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1)
+                                                    If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1) Else Exit Try
                                                     Dim DiskF As String = "Deleted : " & timee & " - " & oDrive.Name & a1 & vbCrLf
                                                     My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
                                                     Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & a1)
@@ -47,7 +47,7 @@ Partial Public Class Form1
                                         Catch
                                             Dim rezult As String = MsgBox("Do you want to delete " & oDrive.Name & a1 & "?", MsgBoxStyle.YesNo)
                                             If rezult = 6 Then
-                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1)
+                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1) Else Exit Try
                                                 Dim DiskF As String = "Deleted : " & timee & " - " & oDrive.Name & a1 & vbCrLf
                                                 My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
                                                 Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & a1)
@@ -76,7 +76,7 @@ Partial Public Class Form1
                                     If a1 <> "" Then
                                         Try
                                             If shell.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\autokill") = "1" Then
-                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1)
+                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1) Else Exit Try
                                                 Dim DiskF As String = "Deleted : " & timee & " - " & oDrive.Name & a1 & vbCrLf
                                                 My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
                                                 Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & a1)
@@ -87,7 +87,7 @@ Partial Public Class Form1
                                             Else
                                                 Dim rezult As String = MsgBox("Do you want to delete " & oDrive.Name & a1 & "?", MsgBoxStyle.YesNo)
                                                 If rezult = 6 Then
-                                                    If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1)
+                                                    If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1) Else Exit Try
                                                     Dim DiskF As String = "Deleted : " & timee & " - " & oDrive.Name & a1 & vbCrLf
                                                     My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
                                                     Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & a1)
@@ -100,7 +100,7 @@ Partial Public Class Form1
                                         Catch
                                             Dim rezult As String = MsgBox("Do you want to delete " & oDrive.Name & a1 & "?", MsgBoxStyle.YesNo)
                                             If rezult = 6 Then
-                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1)
+                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1) Else Exit Try
                                                 Dim DiskF As String = "Deleted : " & timee & " - " & oDrive.Name & a1 & vbCrLf
                                                 My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
                                                 Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & a1)
@@ -129,7 +129,7 @@ Partial Public Class Form1
                                     If a1 <> "" Then
                                         Try
                                             If shell.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\autokill") = "1" Then
-                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1)
+                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1) Else Exit Try
                                                 Dim DiskF As String = "Deleted : " & timee & " - " & oDrive.Name & a1 & vbCrLf
                                                 My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
                                                 Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & a1)
@@ -140,7 +140,7 @@ Partial Public Class Form1
                                             Else
                                                 Dim rezult As String = MsgBox("Do you want to delete " & oDrive.Name & a1 & "?", MsgBoxStyle.YesNo)
                                                 If rezult = 6 Then
-                                                    If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1)
+                                                    If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1) Else Exit Try
                                                     Dim DiskF As String = "Deleted : " & timee & " - " & oDrive.Name & a1 & vbCrLf
                                                     My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
                                                     Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & a1)
@@ -153,7 +153,7 @@ Partial Public Class Form1
                                         Catch
                                             Dim rezult As String = MsgBox("Do you want to delete " & oDrive.Name & a1 & "?", MsgBoxStyle.YesNo)
                                             If rezult = 6 Then
-                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1)
+                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1) Else Exit Try
                                                 Dim DiskF As String = "Deleted : " & timee & " - " & oDrive.Name & a1 & vbCrLf
                                                 My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
                                                 Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & a1)
@@ -182,7 +182,7 @@ Partial Public Class Form1
                                     If a1 <> "" Then
                                         Try
                                             If shell.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\autokill") = "1" Then
-                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1)
+                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1) Else Exit Try
                                                 Dim DiskF As String = "Deleted : " & timee & " - " & oDrive.Name & a1 & vbCrLf
                                                 My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
                                                 Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & a1)
@@ -193,7 +193,7 @@ Partial Public Class Form1
                                             Else
                                                 Dim rezult As String = MsgBox("Do you want to delete " & oDrive.Name & a1 & "?", MsgBoxStyle.YesNo)
                                                 If rezult = 6 Then
-                                                    If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1)
+                                                    If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1) Else Exit Try
                                                     Dim DiskF As String = "Deleted : " & timee & " - " & oDrive.Name & a1 & vbCrLf
                                                     My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
                                                     Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & a1)
@@ -206,7 +206,7 @@ Partial Public Class Form1
                                         Catch
                                             Dim rezult As String = MsgBox("Do you want to delete " & oDrive.Name & a1 & "?", MsgBoxStyle.YesNo)
                                             If rezult = 6 Then
-                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1)
+                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1) Else Exit Try
                                                 Dim DiskF As String = "Deleted : " & timee & " - " & oDrive.Name & a1 & vbCrLf
                                                 My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
                                                 Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & a1)

@@ -26,6 +26,14 @@ Module Helpers
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
     End Sub
 
+    ''' <summary>Answers with the given result each prompt (MsgBox) shown until Dispose.</summary>
+    Public Function Answer(ByVal result As DialogResult) As Timer
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub() Array.ForEach(Application.OpenForms.OfType(Of Form).Where(Function(f) f.Modal).ToArray(), Sub(prompt) prompt.DialogResult = result)
+        timer.Start()
+        Return timer
+    End Function
+
     ''' <summary>Sets a switch of HKEY_LOCAL_MACHINE\Software\ralriBex; Nothing removes it.</summary>
     Public Sub Switch(ByVal name As String, ByVal value As String)
         If value Is Nothing Then

@@ -1,5 +1,6 @@
 ''' <summary>
-''' The scans on the stand-in flash drive /media/usb\, with autokill "1" so that no prompt waits.
+''' The scans on the stand-in flash drive /media/usb\, with autokill "1" so that no prompt waits unless
+''' a test answers it.
 ''' </summary>
 Public Class ScanTests
 
@@ -42,6 +43,23 @@ Public Class ScanTests
     End Sub
 
     <Fact>
+    Public Sub ScanWithoutAutokillAsksForEachTargetAndAutorunInfAndReportsOnlyWhatItDeleted()
+        Switch("autokill", "0")
+        Using usb As New FlashDrive("Autorun.inf", "VIRUS.EXE")
+            Dim form = ShownForm1()
+            Using Answer(DialogResult.Yes)
+                Click(form.PictureBox2)
+            End Using
+
+            Assert.False(usb.Has("VIRUS.EXE"))
+            Assert.True(Directory.Exists(Path.Combine(usb.Data, "Autorun.inf")))
+            Assert.Equal(2, form.Protection1.ListBox1.Items.Count)
+            Assert.Equal(2, File.ReadAllLines(DayReport()).Length)
+            Close(form)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TrayScanRunsOnlyWhileRealtimeIsOn()
         Using usb As New FlashDrive("Autorun.inf", "VIRUS.EXE")
             Dim form = ShownForm1()
@@ -55,6 +73,9 @@ Public Class ScanTests
             Assert.False(usb.Has("VIRUS.EXE"))
             Assert.True(Directory.Exists(Path.Combine(usb.Data, "Autorun.inf")))
             Assert.StartsWith("Scan Completed!", form.NotifyIcon1.BalloonTipText)
+            ' Autorun.inf names three more files that the drive lacks: none is reported deleted.
+            Assert.Equal(2, form.Protection1.ListBox1.Items.Count)
+            Assert.Equal(2, File.ReadAllLines(DayReport()).Length)
             Close(form)
         End Using
     End Sub
