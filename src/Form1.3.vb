@@ -124,6 +124,7 @@ Partial Public Class Form1
                                         Loop While myReader1.Peek <> -1
                                         myReader1.Close()
                                     Catch
+                                        If myReader1 IsNot Nothing Then myReader1.Close()
                                         Me.NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                                         Me.NotifyIcon1.BalloonTipText = "Can't delete " & drive.Name & a1
                                         Me.NotifyIcon1.ShowBalloonTip(1)
@@ -199,6 +200,7 @@ Partial Public Class Form1
                                         Loop While myReader1.Peek <> -1
                                         myReader1.Close()
                                     Catch
+                                        If myReader1 IsNot Nothing Then myReader1.Close()
                                         Me.NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                                         Me.NotifyIcon1.BalloonTipText = "Can't delete " & drive.Name & a1
                                         Me.NotifyIcon1.ShowBalloonTip(1)
@@ -274,6 +276,7 @@ Partial Public Class Form1
                                         Loop While myReader1.Peek <> -1
                                         myReader1.Close()
                                     Catch
+                                        If myReader1 IsNot Nothing Then myReader1.Close()
                                         Me.NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                                         Me.NotifyIcon1.BalloonTipText = "Can't delete " & drive.Name & a1
                                         Me.NotifyIcon1.ShowBalloonTip(1)
@@ -349,6 +352,7 @@ Partial Public Class Form1
                                         Loop While myReader1.Peek <> -1
                                         myReader1.Close()
                                     Catch
+                                        If myReader1 IsNot Nothing Then myReader1.Close()
                                         Me.NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                                         Me.NotifyIcon1.BalloonTipText = "Can't delete " & drive.Name & a1
                                         Me.NotifyIcon1.ShowBalloonTip(1)

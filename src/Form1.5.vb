@@ -81,6 +81,7 @@ Partial Public Class Form1
                         Loop While Not myReader1.Peek = -1
                         myReader1.Close()
                     Catch
+                        If myReader1 IsNot Nothing Then myReader1.Close()
                         NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                         NotifyIcon1.BalloonTipText = "Can't delete " + d.Name + a1
                         NotifyIcon1.ShowBalloonTip(1)
@@ -156,6 +157,7 @@ Partial Public Class Form1
                         Loop While Not myReader1.Peek = -1
                         myReader1.Close()
                     Catch
+                        If myReader1 IsNot Nothing Then myReader1.Close()
                         NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                         delete = delete + "Can't delete " + d.Name + a1
                         NotifyIcon1.BalloonTipText = delete
@@ -234,6 +236,7 @@ Partial Public Class Form1
                         Loop While Not myReader1.Peek = -1
                         myReader1.Close()
                     Catch
+                        If myReader1 IsNot Nothing Then myReader1.Close()
                         NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                         NotifyIcon1.BalloonTipText = "Can't delete " + d.Name + a1
                         NotifyIcon1.ShowBalloonTip(1)
@@ -311,6 +314,7 @@ Partial Public Class Form1
                         Loop While Not myReader1.Peek = -1
                         myReader1.Close()
                     Catch
+                        If myReader1 IsNot Nothing Then myReader1.Close()
                         NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                         NotifyIcon1.BalloonTipText = "Can't delete " + d.Name + a1
                         NotifyIcon1.ShowBalloonTip(1)

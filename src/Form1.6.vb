@@ -62,6 +62,7 @@ Partial Public Class Form1
                             Loop Until myReader1.Peek = -1
                             myReader1.Close()
                         Catch
+                            If myReader1 IsNot Nothing Then myReader1.Close()
                             NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                             NotifyIcon1.BalloonTipText = "Can't delete " & oDrive.Name & a1
                             NotifyIcon1.ShowBalloonTip(1)
@@ -115,6 +116,7 @@ Partial Public Class Form1
                             Loop Until myReader1.Peek = -1
                             myReader1.Close()
                         Catch
+                            If myReader1 IsNot Nothing Then myReader1.Close()
                             NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                             NotifyIcon1.BalloonTipText = "Can't delete " & oDrive.Name & a1
                             NotifyIcon1.ShowBalloonTip(1)
@@ -168,6 +170,7 @@ Partial Public Class Form1
                             Loop Until myReader1.Peek = -1
                             myReader1.Close()
                         Catch
+                            If myReader1 IsNot Nothing Then myReader1.Close()
                             NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                             NotifyIcon1.BalloonTipText = "Can't delete " & oDrive.Name & a1
                             NotifyIcon1.ShowBalloonTip(1)
@@ -221,6 +224,7 @@ Partial Public Class Form1
                             Loop Until myReader1.Peek = -1
                             myReader1.Close()
                         Catch
+                            If myReader1 IsNot Nothing Then myReader1.Close()
                             NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                             NotifyIcon1.BalloonTipText = "Can't delete " & oDrive.Name & a1
                             NotifyIcon1.ShowBalloonTip(1)
