@@ -443,10 +443,12 @@ Partial Public Class Form1
                             End If
                         Next
                     Else
+                        MyBase.WndProc(m)
                         Exit Sub
                     End If
 
                 Catch
+                    MyBase.WndProc(m)
                     Exit Sub
                 End Try
                 Me.NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"

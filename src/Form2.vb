@@ -32,8 +32,10 @@ Public Class Form2
     End Sub
 
     Private Sub ListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
-        ' This also runs when an item is removed. Any error here leaves the previous text shown.
+        ' This also runs when an item is removed. The text box is cleared first, so an error here
+        ' leaves it empty rather than showing another file's text.
         On Error Resume Next
+        TextBox1.Text = ""
         Dim myFile As String
         myFile = ListBox1.SelectedItem
         Dim myReader As New System.IO.StreamReader(myFile)

@@ -96,6 +96,7 @@ Public Class UserControl1
                         My.Computer.Network.DownloadFile(download, My.Application.Info.DirectoryPath.ToString & "\patch.exe", "", "", True, Integer.MaxValue, False)
                     Catch
                         MsgBox("Can't download update file form " + download(), MsgBoxStyle.Exclamation)
+                        Exit Sub
                     End Try
                     Call Sleep(500)
                     Try
