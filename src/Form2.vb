@@ -5,25 +5,23 @@ Public Class Form2
     Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' This lists the full paths in the Report folder next to the executable. The folder must
         ' exist, otherwise GetFiles throws.
-        For Each suti In Directory.GetFiles(My.Application.Info.DirectoryPath.ToString + "\Report")
-            ' FSO is the shared Module1 field, so this replaces the object it held.
-            FSO = suti
-            ListBox1.Items.Add(FSO)
-        Next suti
+        For Each reportFile In Directory.GetFiles(My.Application.Info.DirectoryPath.ToString + "\Report")
+            ListBox1.Items.Add(reportFile)
+        Next reportFile
         Me.Opacity = 0.85
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Try
-            Dim linelist As String
+            Dim reportFile As String
             ' With no selection this is Nothing, and the Delete call throws into the message
             ' below.
-            linelist = ListBox1.SelectedItem
-            File.Delete(linelist)
+            reportFile = ListBox1.SelectedItem
+            File.Delete(reportFile)
             ' The item is removed only after Delete returns without throwing.
-            ListBox1.Items.Remove(linelist)
-            If (File.Exists(linelist)) Then
-                File.Delete(linelist)
+            ListBox1.Items.Remove(reportFile)
+            If File.Exists(reportFile) Then
+                File.Delete(reportFile)
             End If
         Catch
             MsgBox("Can't delete file")
@@ -48,9 +46,8 @@ Public Class Form2
         ' listed.
         ListBox1.Items.Clear()
         TextBox1.Text = ""
-        For Each suti In Directory.GetFiles(My.Application.Info.DirectoryPath.ToString + "\Report")
-            FSO = suti
-            ListBox1.Items.Add(FSO)
-        Next suti
+        For Each reportFile In Directory.GetFiles(My.Application.Info.DirectoryPath.ToString + "\Report")
+            ListBox1.Items.Add(reportFile)
+        Next reportFile
     End Sub
 End Class

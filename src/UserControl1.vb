@@ -28,48 +28,46 @@ Public Class UserControl1
     End Function
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim watx As Object
-        watx = CreateObject("WScript.Shell")
+        Dim WSHShell As Object
+        WSHShell = CreateObject("WScript.Shell")
         Try
             If IsConnectionAvailable() Then
-                watx.regwrite("HKEY_LOCAL_MACHINE\Software\ralriBex\updateinfo\newversion", newversion)
-                watx.regwrite("HKEY_LOCAL_MACHINE\Software\ralriBex\updateinfo\readserver", My.Settings.ReadServer)
-                watx.regwrite("HKEY_LOCAL_MACHINE\Software\ralriBex\updateinfo\download", download)
-                watx.regwrite("HKEY_LOCAL_MACHINE\Software\ralriBex\location", Application.ExecutablePath.ToString)
+                WSHShell.regwrite("HKEY_LOCAL_MACHINE\Software\ralriBex\updateinfo\newversion", newversion)
+                WSHShell.regwrite("HKEY_LOCAL_MACHINE\Software\ralriBex\updateinfo\readserver", My.Settings.ReadServer)
+                WSHShell.regwrite("HKEY_LOCAL_MACHINE\Software\ralriBex\updateinfo\download", download)
+                WSHShell.regwrite("HKEY_LOCAL_MACHINE\Software\ralriBex\location", Application.ExecutablePath)
             End If
         Catch
         End Try
-        Dim wat As Object
-        wat = CreateObject("WScript.Shell")
-        Dim newversi As Object
+        Dim regValue As Object
         Try
-            newversi = wat.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\updateinfo\newversion")
-            If newversi = "" Then
+            regValue = WSHShell.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\updateinfo\newversion")
+            If regValue = "" Then
                 Me.Label2.Text = "New version : Unknown"
             Else
-                Me.Label2.Text = "New version : " & newversi
+                Me.Label2.Text = "New version : " & regValue
             End If
         Catch
             Me.Label2.Text = "New version : Unknown"
         End Try
 
         Try
-            newversi = wat.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\updateinfo\readserver")
-            If newversi = "" Then
+            regValue = WSHShell.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\updateinfo\readserver")
+            If regValue = "" Then
                 Me.Label3.Text = "Read url for download : Unknown"
             Else
-                Me.Label3.Text = "Read url for download : " & newversi
+                Me.Label3.Text = "Read url for download : " & regValue
             End If
         Catch
             Me.Label3.Text = "Read url for download : Unknown"
         End Try
 
         Try
-            newversi = wat.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\updateinfo\download")
-            If newversi = "" Then
+            regValue = WSHShell.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\updateinfo\download")
+            If regValue = "" Then
                 Me.Label4.Text = "Url for download : Unknown"
             Else
-                Me.Label4.Text = "Url for download : " & newversi
+                Me.Label4.Text = "Url for download : " & regValue
             End If
         Catch
             Me.Label4.Text = "Url for download : Unknown"
@@ -77,17 +75,17 @@ Public Class UserControl1
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim wat As Object
-        wat = CreateObject("WScript.Shell")
+        Dim WSHShell As Object
+        WSHShell = CreateObject("WScript.Shell")
         Try
-            Dim newversin
-            newversin = wat.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\updateinfo\newversion")
-            If newversin = "" Then
+            Dim regValue
+            regValue = WSHShell.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\updateinfo\newversion")
+            If regValue = "" Then
                 MsgBox("Plase click refresh then click update", MsgBoxStyle.Information, "Error Update")
                 Exit Sub
             End If
             Try
-                If Val(newversin) > 2.5 Then
+                If Val(regValue) > 2.5 Then
                     If IO.File.Exists(My.Application.Info.DirectoryPath.ToString & "\patch.exe") Then
                         IO.File.SetAttributes(My.Application.Info.DirectoryPath.ToString & "\patch.exe", IO.FileAttributes.Normal)
                         IO.File.Delete(My.Application.Info.DirectoryPath.ToString & "\patch.exe")
@@ -105,7 +103,7 @@ Public Class UserControl1
                         MsgBox("Error can't open patch.exe for update ralriBex", MsgBoxStyle.Exclamation)
                     End Try
                 Else
-                    If Val(newversin) = 2.5 Then
+                    If Val(regValue) = 2.5 Then
                         MsgBox("Your version is Latest", MsgBoxStyle.Information, "Update")
                         Exit Sub
                     End If
@@ -119,23 +117,23 @@ Public Class UserControl1
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        Dim wat As Object
-        wat = CreateObject("WScript.Shell")
+        Dim WSHShell As Object
+        WSHShell = CreateObject("WScript.Shell")
         Try
-            Dim newversin
-            newversin = wat.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\updateinfo\newversion")
-            If newversin = "" Then
+            Dim regValue
+            regValue = WSHShell.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\updateinfo\newversion")
+            If regValue = "" Then
                 MsgBox("Plase click refresh then click update", MsgBoxStyle.Information, "Error Update")
                 Exit Sub
             End If
             Try
                 Try
-                    newversin = wat.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\updateinfo\download")
-                    If newversin = "" Then
+                    regValue = WSHShell.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\updateinfo\download")
+                    If regValue = "" Then
                         MsgBox("Plase click refresh then click Download Update File", MsgBoxStyle.Information, "Error Update")
                         Exit Sub
                     End If
-                    Process.Start(newversin)
+                    Process.Start(regValue)
                 Catch
                     MsgBox("Plase click refresh then click Download Update File", MsgBoxStyle.Information, "Error Update")
                 End Try
