@@ -8,12 +8,12 @@ Partial Public Class Form1
         If m.Msg = WM_DEVICECHANGE Then ' WM_DEVICECHANGE message
             ' notification about added device
             If m.WParam.ToInt32 = DBT_DEVICEARRIVAL Then
-                Dim [cObj] As Object
-                [cObj] = CreateObject("WScript.Shell")
+                Dim WSHShell As Object
+                WSHShell = CreateObject("WScript.Shell")
                 Try
-                    Dim a As Object
-                    a = [cObj].RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\realtime")
-                    If a = "1" Then
+                    Dim realtime As Object
+                    realtime = WSHShell.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\realtime")
+                    If realtime = "1" Then
 
                         Me.NotifyIcon1.BalloonTipText = "A plug flashdrive."
                         Me.NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
@@ -25,9 +25,9 @@ Partial Public Class Form1
                         For Each drive As DriveInfo In DriveInfo.GetDrives
                             If InStr(drive.DriveType.ToString, "Removable") Then
                                 Try
-                                    Dim ff As Object
-                                    ff = [cObj].RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\killlnk")
-                                    If ff = "1" Then
+                                    Dim killLnk As Object
+                                    killLnk = WSHShell.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\killlnk")
+                                    If killLnk = "1" Then
                                         Dim dInfo As New DirectoryInfo(drive.Name)
                                         Dim fs() As FileInfo = dInfo.GetFiles("*.lnk")
                                         For Each f As FileInfo In fs
@@ -63,9 +63,9 @@ Partial Public Class Form1
                                                 If a1 = "" Then
                                                 Else
                                                     Try
-                                                        Dim fff As Object
-                                                        fff = [cObj].RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\autokill")
-                                                        If fff = "1" Then
+                                                        Dim CanKill As Object
+                                                        CanKill = WSHShell.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\autokill")
+                                                        If CanKill = "1" Then
                                                             If File.Exists(drive.Name & a1) Then
                                                                 File.SetAttributes(drive.Name & a1, FileAttributes.Normal)
                                                                 File.Delete(drive.Name & a1)
@@ -139,9 +139,9 @@ Partial Public Class Form1
                                                 If a1 = "" Then
                                                 Else
                                                     Try
-                                                        Dim fff As Object
-                                                        fff = [cObj].RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\autokill")
-                                                        If fff = "1" Then
+                                                        Dim CanKill As Object
+                                                        CanKill = WSHShell.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\autokill")
+                                                        If CanKill = "1" Then
                                                             If File.Exists(drive.Name & a1) Then
                                                                 File.SetAttributes(drive.Name & a1, FileAttributes.Normal)
                                                                 File.Delete(drive.Name & a1)
@@ -215,9 +215,9 @@ Partial Public Class Form1
                                                 If a1 = "" Then
                                                 Else
                                                     Try
-                                                        Dim fff As Object
-                                                        fff = [cObj].RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\autokill")
-                                                        If fff = "1" Then
+                                                        Dim CanKill As Object
+                                                        CanKill = WSHShell.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\autokill")
+                                                        If CanKill = "1" Then
                                                             If File.Exists(drive.Name & a1) Then
                                                                 File.SetAttributes(drive.Name & a1, FileAttributes.Normal)
                                                                 File.Delete(drive.Name & a1)
@@ -291,9 +291,9 @@ Partial Public Class Form1
                                                 If a1 = "" Then
                                                 Else
                                                     Try
-                                                        Dim fff As Object
-                                                        fff = [cObj].RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\autokill")
-                                                        If fff = "1" Then
+                                                        Dim CanKill As Object
+                                                        CanKill = WSHShell.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\autokill")
+                                                        If CanKill = "1" Then
                                                             If File.Exists(drive.Name & a1) Then
                                                                 File.SetAttributes(drive.Name & a1, FileAttributes.Normal)
                                                                 File.Delete(drive.Name & a1)
@@ -360,9 +360,9 @@ Partial Public Class Form1
                                     Try
                                         If File.Exists(drive.Name & "\Autorun.inf") Then
 
-                                            Dim a3 As Object
-                                            a3 = [cObj].RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\autokill")
-                                            If a3 = "1" Then
+                                            Dim CanKill2 As Object
+                                            CanKill2 = WSHShell.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\autokill")
+                                            If CanKill2 = "1" Then
                                                 Try
                                                     If File.Exists(drive.Name & "\Autorun.inf") Then
                                                         File.SetAttributes(drive.Name & "\Autorun.inf", FileAttributes.Normal)
