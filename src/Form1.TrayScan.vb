@@ -7,8 +7,8 @@ Partial Public Class Form1
         Dim shell = CreateObject("WScript.Shell")
         Try
             If shell.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\realtime") = "1" Then
-                Dim timee As String
-                timee = CStr(DateTime.Now)
+                Dim dtime As String
+                dtime = CStr(DateTime.Now)
                 Dim oDrives() As System.IO.DriveInfo
                 oDrives = System.IO.DriveInfo.GetDrives()
                 For Each oDrive In oDrives
@@ -23,10 +23,10 @@ Partial Public Class Form1
                                     If a1 <> "" Then
                                         Try
                                             If shell.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\autokill") = "1" Then
-                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1) Else Exit Try
-                                                Dim DiskF As String = "Deleted : " & timee & " - " & oDrive.Name & a1 & vbCrLf
-                                                My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
-                                                Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & a1)
+                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & a1) Else Exit Try
+                                                Dim datdel As String = "Deleted : " & dtime & " - " & oDrive.Name & a1 & vbCrLf
+                                                My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, datdel, True)
+                                                Protection1.ListBox1.Items.Add("Deleted : " & dtime & " - " & oDrive.Name & a1)
                                                 Me.delete = delete & "Deleted : " & oDrive.Name & a1 & vbCrLf
                                                 NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                                                 NotifyIcon1.BalloonTipText = delete
@@ -34,10 +34,10 @@ Partial Public Class Form1
                                             Else
                                                 Dim rezult As String = MsgBox("Do you want to delete " & oDrive.Name & a1 & "?", MsgBoxStyle.YesNo)
                                                 If rezult = 6 Then
-                                                    If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1) Else Exit Try
-                                                    Dim DiskF As String = "Deleted : " & timee & " - " & oDrive.Name & a1 & vbCrLf
-                                                    My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
-                                                    Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & a1)
+                                                    If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & a1) Else Exit Try
+                                                    Dim datdel As String = "Deleted : " & dtime & " - " & oDrive.Name & a1 & vbCrLf
+                                                    My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, datdel, True)
+                                                    Protection1.ListBox1.Items.Add("Deleted : " & dtime & " - " & oDrive.Name & a1)
                                                     Me.delete = delete & "Deleted : " & oDrive.Name & a1 & vbCrLf
                                                     NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                                                     NotifyIcon1.BalloonTipText = delete
@@ -47,10 +47,10 @@ Partial Public Class Form1
                                         Catch
                                             Dim rezult As String = MsgBox("Do you want to delete " & oDrive.Name & a1 & "?", MsgBoxStyle.YesNo)
                                             If rezult = 6 Then
-                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1) Else Exit Try
-                                                Dim DiskF As String = "Deleted : " & timee & " - " & oDrive.Name & a1 & vbCrLf
-                                                My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
-                                                Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & a1)
+                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & a1) Else Exit Try
+                                                Dim datdel As String = "Deleted : " & dtime & " - " & oDrive.Name & a1 & vbCrLf
+                                                My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, datdel, True)
+                                                Protection1.ListBox1.Items.Add("Deleted : " & dtime & " - " & oDrive.Name & a1)
                                                 Me.delete = delete & "Deleted : " & oDrive.Name & a1 & vbCrLf
                                                 NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                                                 NotifyIcon1.BalloonTipText = delete
@@ -77,10 +77,10 @@ Partial Public Class Form1
                                     If a1 <> "" Then
                                         Try
                                             If shell.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\autokill") = "1" Then
-                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1) Else Exit Try
-                                                Dim DiskF As String = "Deleted : " & timee & " - " & oDrive.Name & a1 & vbCrLf
-                                                My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
-                                                Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & a1)
+                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & a1) Else Exit Try
+                                                Dim datdel As String = "Deleted : " & dtime & " - " & oDrive.Name & a1 & vbCrLf
+                                                My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, datdel, True)
+                                                Protection1.ListBox1.Items.Add("Deleted : " & dtime & " - " & oDrive.Name & a1)
                                                 Me.delete = delete & "Deleted : " & oDrive.Name & a1 & vbCrLf
                                                 NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                                                 NotifyIcon1.BalloonTipText = delete
@@ -88,10 +88,10 @@ Partial Public Class Form1
                                             Else
                                                 Dim rezult As String = MsgBox("Do you want to delete " & oDrive.Name & a1 & "?", MsgBoxStyle.YesNo)
                                                 If rezult = 6 Then
-                                                    If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1) Else Exit Try
-                                                    Dim DiskF As String = "Deleted : " & timee & " - " & oDrive.Name & a1 & vbCrLf
-                                                    My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
-                                                    Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & a1)
+                                                    If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & a1) Else Exit Try
+                                                    Dim datdel As String = "Deleted : " & dtime & " - " & oDrive.Name & a1 & vbCrLf
+                                                    My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, datdel, True)
+                                                    Protection1.ListBox1.Items.Add("Deleted : " & dtime & " - " & oDrive.Name & a1)
                                                     Me.delete = delete & "Deleted : " & oDrive.Name & a1 & vbCrLf
                                                     NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                                                     NotifyIcon1.BalloonTipText = delete
@@ -101,10 +101,10 @@ Partial Public Class Form1
                                         Catch
                                             Dim rezult As String = MsgBox("Do you want to delete " & oDrive.Name & a1 & "?", MsgBoxStyle.YesNo)
                                             If rezult = 6 Then
-                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1) Else Exit Try
-                                                Dim DiskF As String = "Deleted : " & timee & " - " & oDrive.Name & a1 & vbCrLf
-                                                My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
-                                                Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & a1)
+                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & a1) Else Exit Try
+                                                Dim datdel As String = "Deleted : " & dtime & " - " & oDrive.Name & a1 & vbCrLf
+                                                My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, datdel, True)
+                                                Protection1.ListBox1.Items.Add("Deleted : " & dtime & " - " & oDrive.Name & a1)
                                                 Me.delete = delete & "Deleted : " & oDrive.Name & a1 & vbCrLf
                                                 NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                                                 NotifyIcon1.BalloonTipText = delete
@@ -131,10 +131,10 @@ Partial Public Class Form1
                                     If a1 <> "" Then
                                         Try
                                             If shell.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\autokill") = "1" Then
-                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1) Else Exit Try
-                                                Dim DiskF As String = "Deleted : " & timee & " - " & oDrive.Name & a1 & vbCrLf
-                                                My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
-                                                Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & a1)
+                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & a1) Else Exit Try
+                                                Dim datdel As String = "Deleted : " & dtime & " - " & oDrive.Name & a1 & vbCrLf
+                                                My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, datdel, True)
+                                                Protection1.ListBox1.Items.Add("Deleted : " & dtime & " - " & oDrive.Name & a1)
                                                 Me.delete = delete & "Deleted : " & oDrive.Name & a1 & vbCrLf
                                                 NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                                                 NotifyIcon1.BalloonTipText = delete
@@ -142,10 +142,10 @@ Partial Public Class Form1
                                             Else
                                                 Dim rezult As String = MsgBox("Do you want to delete " & oDrive.Name & a1 & "?", MsgBoxStyle.YesNo)
                                                 If rezult = 6 Then
-                                                    If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1) Else Exit Try
-                                                    Dim DiskF As String = "Deleted : " & timee & " - " & oDrive.Name & a1 & vbCrLf
-                                                    My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
-                                                    Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & a1)
+                                                    If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & a1) Else Exit Try
+                                                    Dim datdel As String = "Deleted : " & dtime & " - " & oDrive.Name & a1 & vbCrLf
+                                                    My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, datdel, True)
+                                                    Protection1.ListBox1.Items.Add("Deleted : " & dtime & " - " & oDrive.Name & a1)
                                                     Me.delete = delete & "Deleted : " & oDrive.Name & a1 & vbCrLf
                                                     NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                                                     NotifyIcon1.BalloonTipText = delete
@@ -155,10 +155,10 @@ Partial Public Class Form1
                                         Catch
                                             Dim rezult As String = MsgBox("Do you want to delete " & oDrive.Name & a1 & "?", MsgBoxStyle.YesNo)
                                             If rezult = 6 Then
-                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1) Else Exit Try
-                                                Dim DiskF As String = "Deleted : " & timee & " - " & oDrive.Name & a1 & vbCrLf
-                                                My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
-                                                Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & a1)
+                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & a1) Else Exit Try
+                                                Dim datdel As String = "Deleted : " & dtime & " - " & oDrive.Name & a1 & vbCrLf
+                                                My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, datdel, True)
+                                                Protection1.ListBox1.Items.Add("Deleted : " & dtime & " - " & oDrive.Name & a1)
                                                 Me.delete = delete & "Deleted : " & oDrive.Name & a1 & vbCrLf
                                                 NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                                                 NotifyIcon1.BalloonTipText = delete
@@ -185,10 +185,10 @@ Partial Public Class Form1
                                     If a1 <> "" Then
                                         Try
                                             If shell.RegRead("HKEY_LOCAL_MACHINE\Software\ralriBex\autokill") = "1" Then
-                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1) Else Exit Try
-                                                Dim DiskF As String = "Deleted : " & timee & " - " & oDrive.Name & a1 & vbCrLf
-                                                My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
-                                                Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & a1)
+                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & a1) Else Exit Try
+                                                Dim datdel As String = "Deleted : " & dtime & " - " & oDrive.Name & a1 & vbCrLf
+                                                My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, datdel, True)
+                                                Protection1.ListBox1.Items.Add("Deleted : " & dtime & " - " & oDrive.Name & a1)
                                                 Me.delete = delete & "Deleted : " & oDrive.Name & a1 & vbCrLf
                                                 NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                                                 NotifyIcon1.BalloonTipText = delete
@@ -196,10 +196,10 @@ Partial Public Class Form1
                                             Else
                                                 Dim rezult As String = MsgBox("Do you want to delete " & oDrive.Name & a1 & "?", MsgBoxStyle.YesNo)
                                                 If rezult = 6 Then
-                                                    If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1) Else Exit Try
-                                                    Dim DiskF As String = "Deleted : " & timee & " - " & oDrive.Name & a1 & vbCrLf
-                                                    My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
-                                                    Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & a1)
+                                                    If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & a1) Else Exit Try
+                                                    Dim datdel As String = "Deleted : " & dtime & " - " & oDrive.Name & a1 & vbCrLf
+                                                    My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, datdel, True)
+                                                    Protection1.ListBox1.Items.Add("Deleted : " & dtime & " - " & oDrive.Name & a1)
                                                     Me.delete = delete & "Deleted : " & oDrive.Name & a1 & vbCrLf
                                                     NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                                                     NotifyIcon1.BalloonTipText = delete
@@ -209,10 +209,10 @@ Partial Public Class Form1
                                         Catch
                                             Dim rezult As String = MsgBox("Do you want to delete " & oDrive.Name & a1 & "?", MsgBoxStyle.YesNo)
                                             If rezult = 6 Then
-                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & "" & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & "" & a1) Else Exit Try
-                                                Dim DiskF As String = "Deleted : " & timee & " - " & oDrive.Name & a1 & vbCrLf
-                                                My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
-                                                Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & a1)
+                                                If IO.File.Exists(oDrive.Name & a1) Then IO.File.SetAttributes(oDrive.Name & a1, IO.FileAttributes.Normal) : IO.File.Delete(oDrive.Name & a1) Else Exit Try
+                                                Dim datdel As String = "Deleted : " & dtime & " - " & oDrive.Name & a1 & vbCrLf
+                                                My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, datdel, True)
+                                                Protection1.ListBox1.Items.Add("Deleted : " & dtime & " - " & oDrive.Name & a1)
                                                 Me.delete = delete & "Deleted : " & oDrive.Name & a1 & vbCrLf
                                                 NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                                                 NotifyIcon1.BalloonTipText = delete
@@ -238,9 +238,9 @@ Partial Public Class Form1
                                         NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                                         NotifyIcon1.BalloonTipText = delete
                                         NotifyIcon1.ShowBalloonTip(1)
-                                        Dim DiskF = "Deleted : " & timee & " - " & oDrive.Name & "Autorun.inf" & vbCrLf
-                                        My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
-                                        Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & "Autorun.inf")
+                                        Dim datdel = "Deleted : " & dtime & " - " & oDrive.Name & "Autorun.inf" & vbCrLf
+                                        My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, datdel, True)
+                                        Protection1.ListBox1.Items.Add("Deleted : " & dtime & " - " & oDrive.Name & "Autorun.inf")
                                         IO.Directory.CreateDirectory(oDrive.Name & "Autorun.inf")
                                         IO.File.SetAttributes(oDrive.Name & "Autorun.inf", IO.FileAttributes.Hidden)
                                     Catch
@@ -258,9 +258,9 @@ Partial Public Class Form1
                                                 NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                                                 NotifyIcon1.BalloonTipText = delete
                                                 NotifyIcon1.ShowBalloonTip(1)
-                                                Dim DiskF = "Deleted : " & timee & " - " & oDrive.Name & "Autorun.inf" & vbCrLf
-                                                My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
-                                                Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & "Autorun.inf")
+                                                Dim datdel = "Deleted : " & dtime & " - " & oDrive.Name & "Autorun.inf" & vbCrLf
+                                                My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, datdel, True)
+                                                Protection1.ListBox1.Items.Add("Deleted : " & dtime & " - " & oDrive.Name & "Autorun.inf")
                                                 IO.Directory.CreateDirectory(oDrive.Name & "Autorun.inf")
                                                 IO.File.SetAttributes(oDrive.Name & "Autorun.inf", IO.FileAttributes.Hidden)
                                             Catch
@@ -282,9 +282,9 @@ Partial Public Class Form1
                                         NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
                                         NotifyIcon1.BalloonTipText = delete
                                         NotifyIcon1.ShowBalloonTip(1)
-                                        Dim DiskF = "Deleted : " & timee & " - " & oDrive.Name & "Autorun.inf" & vbCrLf
-                                        My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, DiskF, True)
-                                        Protection1.ListBox1.Items.Add("Deleted : " & timee & " - " & oDrive.Name & "Autorun.inf")
+                                        Dim datdel = "Deleted : " & dtime & " - " & oDrive.Name & "Autorun.inf" & vbCrLf
+                                        My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Date.Today.Day & "-" & Date.Today.Month & "-" & Date.Today.Year, datdel, True)
+                                        Protection1.ListBox1.Items.Add("Deleted : " & dtime & " - " & oDrive.Name & "Autorun.inf")
                                         IO.Directory.CreateDirectory(oDrive.Name & "Autorun.inf")
                                         IO.File.SetAttributes(oDrive.Name & "Autorun.inf", IO.FileAttributes.Hidden)
                                     Catch
