@@ -56,9 +56,9 @@ Partial Public Class Form1
                                     Try
                                         myReader1 = New StreamReader(drive.Name & "Autorun.inf", System.Text.Encoding.Default)
                                         Do
-                                            _String1 = UCase(myReader1.ReadLine)
-                                            If InStr(_String1, "OPEN=") > 0 Then
-                                                a1 = _String1
+                                            autorunLine = UCase(myReader1.ReadLine)
+                                            If InStr(autorunLine, "OPEN=") > 0 Then
+                                                a1 = autorunLine
                                                 a1 = a1.Replace("OPEN=", "")
                                                 If a1 = "" Then
                                                 Else
@@ -132,9 +132,9 @@ Partial Public Class Form1
                                     Try
                                         myReader1 = New StreamReader(drive.Name & "Autorun.inf", System.Text.Encoding.Default)
                                         Do
-                                            _String1 = UCase(myReader1.ReadLine)
-                                            If InStr(_String1, "ICON=") > 0 Then
-                                                a1 = _String1
+                                            autorunLine = UCase(myReader1.ReadLine)
+                                            If InStr(autorunLine, "ICON=") > 0 Then
+                                                a1 = autorunLine
                                                 a1 = a1.Replace("ICON=", "")
                                                 If a1 = "" Then
                                                 Else
@@ -208,9 +208,9 @@ Partial Public Class Form1
                                     Try
                                         myReader1 = New StreamReader(drive.Name & "Autorun.inf", System.Text.Encoding.Default)
                                         Do
-                                            _String1 = UCase(myReader1.ReadLine)
-                                            If InStr(_String1, "SHELL\INSTALL=") > 0 Then
-                                                a1 = _String1
+                                            autorunLine = UCase(myReader1.ReadLine)
+                                            If InStr(autorunLine, "SHELL\INSTALL=") > 0 Then
+                                                a1 = autorunLine
                                                 a1 = a1.Replace("SHELL\INSTALL=", "")
                                                 If a1 = "" Then
                                                 Else
@@ -284,9 +284,9 @@ Partial Public Class Form1
                                     Try
                                         myReader1 = New StreamReader(drive.Name & "Autorun.inf", System.Text.Encoding.Default)
                                         Do
-                                            _String1 = UCase(myReader1.ReadLine)
-                                            If InStr(_String1, "SHELLEXECUTE=") > 0 Then
-                                                a1 = _String1
+                                            autorunLine = UCase(myReader1.ReadLine)
+                                            If InStr(autorunLine, "SHELLEXECUTE=") > 0 Then
+                                                a1 = autorunLine
                                                 a1 = a1.Replace("SHELLEXECUTE=", "")
                                                 If a1 = "" Then
                                                 Else

@@ -15,10 +15,10 @@ Partial Public Class Form1
                     Try
                         myReader1 = New StreamReader(d.Name & "Autorun.inf", Encoding.Default)
                         Do
-                            _String1 = (UCase(myReader1.ReadLine))
-                            If InStr((_String1), "OPEN=") > 0 Then
+                            autorunLine = UCase(myReader1.ReadLine)
+                            If InStr(autorunLine, "OPEN=") > 0 Then
 
-                                a1 = _String1
+                                a1 = autorunLine
                                 a1 = a1.Replace("OPEN=", "")
 
                                 If a1 <> "" Then
@@ -90,9 +90,9 @@ Partial Public Class Form1
                     Try
                         myReader1 = New StreamReader(d.Name & "Autorun.inf", Encoding.Default)
                         Do
-                            _String1 = (UCase(myReader1.ReadLine))
-                            If InStr((_String1), "ICON=") > 0 Then
-                                a1 = _String1
+                            autorunLine = UCase(myReader1.ReadLine)
+                            If InStr(autorunLine, "ICON=") > 0 Then
+                                a1 = autorunLine
                                 a1 = a1.Replace("ICON=", "")
                                 If a1 <> "" Then
                                     Try
@@ -167,10 +167,10 @@ Partial Public Class Form1
                     Try
                         myReader1 = New StreamReader(d.Name & "Autorun.inf", Encoding.Default)
                         Do
-                            _String1 = (UCase(myReader1.ReadLine))
-                            If InStr((_String1), "SHELL\INSTALL=") > 0 Then
+                            autorunLine = UCase(myReader1.ReadLine)
+                            If InStr(autorunLine, "SHELL\INSTALL=") > 0 Then
 
-                                a1 = _String1
+                                a1 = autorunLine
                                 a1 = a1.Replace("SHELL\INSTALL=", "")
 
                                 If a1 <> "" Then
@@ -245,10 +245,10 @@ Partial Public Class Form1
                     Try
                         myReader1 = New StreamReader(d.Name & "Autorun.inf", Encoding.Default)
                         Do
-                            _String1 = (UCase(myReader1.ReadLine))
-                            If InStr((_String1), "SHELLEXECUTE=") > 0 Then
+                            autorunLine = UCase(myReader1.ReadLine)
+                            If InStr(autorunLine, "SHELLEXECUTE=") > 0 Then
 
-                                a1 = _String1
+                                a1 = autorunLine
                                 a1 = a1.Replace("SHELLEXECUTE=", "")
 
                                 If a1 <> "" Then

@@ -13,7 +13,7 @@ Module Module1
     Public FSO = CreateObject("Scripting.FileSystemObject")
     Public Drv = FSO.drives
     Public run As Boolean = True
-    Public _String1 As String
+    Public autorunLine As String
     Public myReader1 As System.IO.StreamReader
     Public a1 As String
 End Module
