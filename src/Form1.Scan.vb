@@ -1,7 +1,5 @@
 Imports System.IO
 Imports System.Text
-Imports Microsoft.Win32
-Imports System.Security.AccessControl
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 

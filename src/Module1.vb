@@ -1,5 +1,3 @@
-Imports System.IO
-
 Module Module1
 
     Public Sub Sleep(ByVal dwMilliseconds As Long)
