@@ -5,15 +5,7 @@ Partial Public Class Form1
     Private components As System.ComponentModel.IContainer
 
 #Region " -Vars,Class,Winapi_Functions- "
-    ''' <summary>
-    ''' The S suffix makes this a Short literal that widens to the Integer 537, the Win32
-    ''' device-change message.
-    ''' </summary>
-    Const WM_DEVICECHANGE As Integer = &H219S
-    ''' <summary>
-    ''' Without a suffix this is the Integer 32768; written as &amp;H8000S it would be the Short
-    ''' -32768 and would not match the event code.
-    ''' </summary>
+    Const WM_DEVICECHANGE As Integer = &H219
     Const DBT_DEVICEARRIVAL As Integer = &H8000
     Private delete As String
 
