@@ -381,34 +381,34 @@ Partial Public Class Form1
                                                     Me.NotifyIcon1.BalloonTipText = "Can't delete " & drive.Name & "Autorun.inf"
                                                     Me.NotifyIcon1.ShowBalloonTip(1)
                                                 End Try
-                                        Else
-                                            If File.Exists(drive.Name & "\Autorun.inf") Then
-                                                Dim ans As String
-                                                ans = MsgBox("Do you want to delete " & drive.Name & "Autorun.inf ?", vbYesNo)
-                                                If ans = vbYes Then
-                                                    Try
-                                                        If File.Exists(drive.Name & "\Autorun.inf") Then
-                                                            File.SetAttributes(drive.Name & "\Autorun.inf", FileAttributes.Normal)
-                                                            File.Delete(drive.Name & "\Autorun.inf")
-                                                        End If
-                                                        Me.delete = Me.delete & "Deleted : " & drive.Name & "Autorun.inf" & vbNewLine
-                                                        Me.NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
-                                                        Me.NotifyIcon1.BalloonTipText = delete
-                                                        Me.NotifyIcon1.ShowBalloonTip(1)
-                                                        Dim target1 As String = "Deleted : " & time & " - " & drive.Name & "Autorun.inf" & vbCrLf
-                                                        My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Today.Day & "-" & Today.Month & "-" & Today.Year, target1, True)
-                                                        Protection1.ListBox1.Items.Add("Deleted : " & time & " - " & drive.Name & "Autorun.inf")
-                                                        Directory.CreateDirectory(drive.Name & "Autorun.inf")
-                                                        IO.File.SetAttributes(drive.Name & "Autorun.inf", vbHidden)
-                                                    Catch
-                                                        Me.NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
-                                                        Me.NotifyIcon1.BalloonTipText = "Can't delete " & drive.Name & "Autorun.inf"
-                                                        Me.NotifyIcon1.ShowBalloonTip(1)
-                                                    End Try
+                                            Else
+                                                If File.Exists(drive.Name & "\Autorun.inf") Then
+                                                    Dim ans As String
+                                                    ans = MsgBox("Do you want to delete " & drive.Name & "Autorun.inf ?", vbYesNo)
+                                                    If ans = vbYes Then
+                                                        Try
+                                                            If File.Exists(drive.Name & "\Autorun.inf") Then
+                                                                File.SetAttributes(drive.Name & "\Autorun.inf", FileAttributes.Normal)
+                                                                File.Delete(drive.Name & "\Autorun.inf")
+                                                            End If
+                                                            Me.delete = Me.delete & "Deleted : " & drive.Name & "Autorun.inf" & vbNewLine
+                                                            Me.NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
+                                                            Me.NotifyIcon1.BalloonTipText = delete
+                                                            Me.NotifyIcon1.ShowBalloonTip(1)
+                                                            Dim target1 As String = "Deleted : " & time & " - " & drive.Name & "Autorun.inf" & vbCrLf
+                                                            My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString & "\Report\" & Today.Day & "-" & Today.Month & "-" & Today.Year, target1, True)
+                                                            Protection1.ListBox1.Items.Add("Deleted : " & time & " - " & drive.Name & "Autorun.inf")
+                                                            Directory.CreateDirectory(drive.Name & "Autorun.inf")
+                                                            IO.File.SetAttributes(drive.Name & "Autorun.inf", vbHidden)
+                                                        Catch
+                                                            Me.NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
+                                                            Me.NotifyIcon1.BalloonTipText = "Can't delete " & drive.Name & "Autorun.inf"
+                                                            Me.NotifyIcon1.ShowBalloonTip(1)
+                                                        End Try
+                                                    Else
+                                                    End If
                                                 Else
                                                 End If
-                                            Else
-                                            End If
                                             End If
                                         End If
                                     Catch

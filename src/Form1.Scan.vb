@@ -344,34 +344,34 @@ Partial Public Class Form1
                                     NotifyIcon1.BalloonTipText = delete
                                     NotifyIcon1.ShowBalloonTip(1)
                                 End Try
-                        Else
-                            If File.Exists(d.Name + "\" + "Autorun.inf") Then
-                                Dim rResult As String
-                                rResult = MsgBox("Do you want to delete " + d.Name + "Autorun.inf ?", MsgBoxStyle.YesNo)
-                                If rResult = vbYes Then
-                                    Try
-                                        If File.Exists(d.Name + "\" + "Autorun.inf") Then
-                                            File.SetAttributes(d.Name + "\" + "Autorun.inf", FileAttributes.Normal)
-                                            File.Delete(d.Name + "\" + "Autorun.inf")
-                                        End If
-                                        delete = delete + "Deleted : " + d.Name + "Autorun.inf" + Environment.NewLine
-                                        NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
-                                        NotifyIcon1.BalloonTipText = delete
-                                        NotifyIcon1.ShowBalloonTip(1)
-                                        Dim datdel As String = "Deleted : " + dtime + " - " + d.Name + "Autorun.inf" + Environment.NewLine
-                                        My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString + "\Report\" + Date.Today.Day.ToString + "-" + Date.Today.Month.ToString + "-" + Date.Today.Year.ToString, datdel, True)
-                                        Protection1.ListBox1.Items.Add("Deleted : " + dtime + " - " + d.Name + "Autorun.inf")
-                                        System.IO.Directory.CreateDirectory(d.Name + "Autorun.inf")
-                                        File.SetAttributes(d.Name + "Autorun.inf", FileAttributes.Hidden)
-                                    Catch
-                                        delete = delete + "Can't delete " + d.Name + "Autorun.inf"
-                                        NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
-                                        NotifyIcon1.BalloonTipText = delete
-                                        NotifyIcon1.ShowBalloonTip(1)
-                                    End Try
-                                Else
+                            Else
+                                If File.Exists(d.Name + "\" + "Autorun.inf") Then
+                                    Dim rResult As String
+                                    rResult = MsgBox("Do you want to delete " + d.Name + "Autorun.inf ?", MsgBoxStyle.YesNo)
+                                    If rResult = vbYes Then
+                                        Try
+                                            If File.Exists(d.Name + "\" + "Autorun.inf") Then
+                                                File.SetAttributes(d.Name + "\" + "Autorun.inf", FileAttributes.Normal)
+                                                File.Delete(d.Name + "\" + "Autorun.inf")
+                                            End If
+                                            delete = delete + "Deleted : " + d.Name + "Autorun.inf" + Environment.NewLine
+                                            NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
+                                            NotifyIcon1.BalloonTipText = delete
+                                            NotifyIcon1.ShowBalloonTip(1)
+                                            Dim datdel As String = "Deleted : " + dtime + " - " + d.Name + "Autorun.inf" + Environment.NewLine
+                                            My.Computer.FileSystem.WriteAllText(My.Application.Info.DirectoryPath.ToString + "\Report\" + Date.Today.Day.ToString + "-" + Date.Today.Month.ToString + "-" + Date.Today.Year.ToString, datdel, True)
+                                            Protection1.ListBox1.Items.Add("Deleted : " + dtime + " - " + d.Name + "Autorun.inf")
+                                            System.IO.Directory.CreateDirectory(d.Name + "Autorun.inf")
+                                            File.SetAttributes(d.Name + "Autorun.inf", FileAttributes.Hidden)
+                                        Catch
+                                            delete = delete + "Can't delete " + d.Name + "Autorun.inf"
+                                            NotifyIcon1.BalloonTipTitle = "telnoTo Autorun Killer"
+                                            NotifyIcon1.BalloonTipText = delete
+                                            NotifyIcon1.ShowBalloonTip(1)
+                                        End Try
+                                    Else
+                                    End If
                                 End If
-                            End If
                             End If
                         End If
                     Catch
